@@ -1,0 +1,27 @@
+Imports cspModCommon
+Imports cspModCommon.modCommon
+
+Public Class TestForm
+    Public Sub New()
+
+        ' 이 호출은 디자이너에 필요합니다.
+        InitializeComponent()
+
+        ' InitializeComponent() 호출 뒤에 초기화 코드를 추가하세요.
+        modCommon.BasePath = Application.StartupPath
+        modCommon.DbConLoad(True)
+    End Sub
+
+    ''' <summary>
+    ''' Loads prescription models for a fixed date and binds them to the grid as a DataTable.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim controll As PrescriptionExprotController = New PrescriptionExprotController
+        controll.SetDate(#1/1/2019#)
+        controll.SetModelList()
+        FpSpread1.DataSource = CsConvert.StructToDataTable(Of PrescriptionModel)(controll.prList)
+        Dim sql As String = "SELECT * FROM setup"
+        ' Reads the setup table and serialises it to an XML string with its schema.
+        CsXML.DataTableToXmlString(My_SELECT(myCon, sql, WSREC.DBDir), "123", XmlWriteMode.WriteSchema)
+    End Sub
+End Class
