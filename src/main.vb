@@ -19,6 +19,7 @@ Public Class Main
             If mainForm Is Nothing OrElse mainForm.IsDisposed Then
                 mainForm = New FrmMain()
             End If
+            mainForm.Show()
         End If
 
     End Sub

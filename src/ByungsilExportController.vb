@@ -1,0 +1,51 @@
+Imports cspModCommon
+
+''' <summary>
+''' Rebuilds the ward board: every bed listed for today with the inpatient lying in it.
+''' </summary>
+Public Class ByungsilExportController
+
+    Public Sub SaveToTable()
+        Dim ymd As String = Now.ToString("yyyyMMdd")
+        Dim wards As List(Of BsModel2) = BsRepository.GetWards(ymd)
+        Dim inpatients As List(Of ItIchModel) = ItIchRepository.GetInpatientList(ymd, ymd)
+
+        Dim bshFind As New BshData.Find
+        bshFind.SetCodeArray(inpatients.Select(Function(x) x.Chart).ToArray())
+        bshFind.SetData()
+        Dim dFind As New DoctorData.Find
+        dFind.SetData()
+        Dim kkFind As New KtData.Find
+
+        Dim bsList As New List(Of ByungsilModel)
+        For Each ward In wards
+            ' The patient whose bed history puts him in this bed today; an empty bed is skipped.
+            Dim ii = inpatients.Find(Function(x) bshFind.GetModel(x.Chart, ymd).bscode = ward.Bscode)
+            If ii Is Nothing Then Continue For
+
+            Dim bsh = bshFind.GetModel(ii.Chart, ymd)
+            Dim doctor = dFind.GetDoctorModel(bsh.jinchal, ymd)
+            kkFind.SetData(modCommon.GetHanbangBySaup(ii.Saup))
+
+            bsList.Add(New ByungsilModel With {
+                .Chart = ii.Chart,
+                .Suname = ii.Suname,
+                .Sex = ii.Sex,
+                .Age = modCommon.AgeCalculate2(ymd, ii.Birthday),
+                .YuhyungName = modCommon.CodeMyungSeek("유형", ii.Yuhyung, False),
+                .JongblName = modCommon.yuhyungCategorySeek(ii.Yuhyung, ii.Jongbl, ii.Gongsang),
+                .DoctorName = doctor.name,
+                .KwamokName = kkFind.GetKwamokName(doctor.kwamok),
+                .Dong = ward.Dong,
+                .Sil = ward.Sil,
+                .Bed = ward.Bed,
+                .Fibymd = ii.Fymd,
+                .Ibymd = ii.Ibymd,
+                .Teymd = ii.Teymd
+            })
+        Next
+
+        ByungsilRepository.Delete()
+        ByungsilRepository.SaveAll(bsList)
+    End Sub
+End Class
