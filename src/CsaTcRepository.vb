@@ -30,6 +30,7 @@ GROUP BY tc_yscode, tc_ycode, tc_myung, tc_danga, tc_hcode, csa_chart, csa_yuhyu
 ORDER BY csa_chart, csa_yuhyung, csa_suname, csa_jumin, tc_yscode, tc_ycode, tc_myung, tc_danga, tc_hcode
 "
         myCon.ChangeDatabase("test")
+        Dapper.DefaultTypeMap.MatchNamesWithUnderscores = True
         Return myCon.Query(Of CsaTcModel)(sql, buffered:=True)
 
     End Function

@@ -9,23 +9,10 @@ Namespace DevExpress.Utils
         Public Property UseFont As Boolean
     End Class
 
-    ''' <summary>Font plus options; setting Font also sets the owner's Font when there is one.</summary>
+    ''' <summary>Font plus options, kept for the designers; the controls draw with their own Font.</summary>
     Public Class AppearanceObject
-        Private ReadOnly _owner As Control
-        Private _font As Font
-        Public Sub New(owner As Control)
-            _owner = owner
-        End Sub
         Public ReadOnly Property Options As New AppearanceOptions()
         Public Property Font As Font
-            Get
-                Return If(_font, If(_owner IsNot Nothing, _owner.Font, Control.DefaultFont))
-            End Get
-            Set(value As Font)
-                _font = value
-                If _owner IsNot Nothing AndAlso value IsNot Nothing Then _owner.Font = value
-            End Set
-        End Property
     End Class
 End Namespace
 
@@ -112,7 +99,7 @@ Namespace DevExpress.XtraEditors
     Public Class XtraUserControl
         Inherits UserControl
         Public Sub New()
-            Appearance = New DevExpress.Utils.AppearanceObject(Me)
+            Appearance = New DevExpress.Utils.AppearanceObject()
         End Sub
         Public ReadOnly Property Appearance As DevExpress.Utils.AppearanceObject
     End Class
@@ -122,8 +109,8 @@ Namespace DevExpress.XtraEditors
         Inherits GroupBox
         Implements ISupportInitialize
         Public Sub New()
-            Appearance = New DevExpress.Utils.AppearanceObject(Me)
-            AppearanceCaption = New DevExpress.Utils.AppearanceObject(Nothing)
+            Appearance = New DevExpress.Utils.AppearanceObject()
+            AppearanceCaption = New DevExpress.Utils.AppearanceObject()
         End Sub
         Public ReadOnly Property Appearance As DevExpress.Utils.AppearanceObject
         Public ReadOnly Property AppearanceCaption As DevExpress.Utils.AppearanceObject
@@ -137,7 +124,7 @@ Namespace DevExpress.XtraEditors
         Inherits Label
         Private _align As ImageAlignToText
         Public Sub New()
-            Appearance = New DevExpress.Utils.AppearanceObject(Me)
+            Appearance = New DevExpress.Utils.AppearanceObject()
             ImageOptions = New ImageOptions(Sub(img) Me.Image = img)
         End Sub
         Public ReadOnly Property Appearance As DevExpress.Utils.AppearanceObject

@@ -298,12 +298,12 @@ Namespace pelnodexModCommon
             End Sub
 
             ''' <summary>
-            ''' The latest main diagnosis of chart and care type between startYmd and endYmd.
+            ''' The latest main diagnosis of chart and care type between startYmd and endYmd (blank: still open).
             ''' </summary>
             Public Function GetMainSkRecord(chart As String, yuhyung As String, startYmd As String, endYmd As String) As SkRecord
                 Dim row = _rows.FirstOrDefault(Function(r) Text(r, "js_chart") = chart AndAlso Text(r, "js_yuhyung") = yuhyung AndAlso
                                                    Text(r, "js_weibgu") = _weibgu AndAlso Text(r, "js_main") = "1" AndAlso
-                                                   Text(r, "js_ymd") >= startYmd AndAlso Text(r, "js_ymd") <= endYmd)
+                                                   Text(r, "js_ymd") >= startYmd AndAlso (endYmd = "" OrElse Text(r, "js_ymd") <= endYmd))
                 Return New SkRecord With {.skCode = Text(row, "js_skcode"), .Etc4 = Text(row, "js_etc4")}
             End Function
         End Class

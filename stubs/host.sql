@@ -25,7 +25,8 @@ CREATE TABLE IF NOT EXISTS bs (bs_dong VARCHAR(3), bs_sil VARCHAR(4), bs_bed VAR
   PRIMARY KEY (bs_dong, bs_sil, bs_bed, bs_symd)) DEFAULT CHARSET=utf8mb4;
 CREATE TABLE IF NOT EXISTS bsh (bsh_auto BIGINT AUTO_INCREMENT PRIMARY KEY, bsh_chart VARCHAR(20), bsh_ibymd VARCHAR(8), bsh_ymd VARCHAR(8),
   bsh_jinchal VARCHAR(10), bsh_bscode VARCHAR(20)) DEFAULT CHARSET=utf8mb4;
-CREATE TABLE IF NOT EXISTS suga (sg_code VARCHAR(20), sg_symd VARCHAR(8), sg_danga DOUBLE, PRIMARY KEY (sg_code, sg_symd)) DEFAULT CHARSET=utf8mb4;
+CREATE TABLE IF NOT EXISTS suga (sg_code VARCHAR(20), sg_symd VARCHAR(8), sg_danga DOUBLE, sg_ycode VARCHAR(20), sg_drugkind VARCHAR(2),
+  sg_behavior VARCHAR(1), sg_dementia VARCHAR(1), PRIMARY KEY (sg_code, sg_symd)) DEFAULT CHARSET=utf8mb4;
 CREATE TABLE IF NOT EXISTS ptsch (pt_auto BIGINT AUTO_INCREMENT PRIMARY KEY, pt_saup VARCHAR(2), pt_ymd VARCHAR(8), pt_chart VARCHAR(20),
   pt_suname VARCHAR(50), pt_sex VARCHAR(1), pt_yuhyung VARCHAR(2), pt_jinchal VARCHAR(10), pt_weibgu VARCHAR(1), pt_basename VARCHAR(50),
   pt_etcname VARCHAR(50), pt_stime VARCHAR(4), pt_etime VARCHAR(4), pt_opername VARCHAR(50), pt_chk VARCHAR(2), pt_etc2 VARCHAR(200),
