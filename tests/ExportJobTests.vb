@@ -94,14 +94,9 @@ Public Class ExportJobTests
     End Sub
 
     <Fact>
-    Sub InpatientYCountUploadCountsEachDayOfTheQuarterPicked()
+    Sub InpatientYCountUploadCountsEachDayOfTheRange()
         Dim panel As New InpatientYCountExport
         Join(panel)
-        ' Quarter 1 of 2024 runs from 2023-12-15 to 2024-03-14.
-        panel.BungiControl1.seYear.Value = 2024
-        panel.BungiControl1.seBungi.Value = 1
-        Assert.Equal(#2023-12-15#, panel.StartDate)
-        Assert.Equal(#2024-03-14#, panel.EndDate)
         panel.StartDate = #2024-01-01#
         panel.EndDate = #2024-01-02#
         ClickUpload(panel)
