@@ -47,6 +47,28 @@ Namespace pelnodexModCommon
         End Function
     End Module
 
+    ''' <summary>
+    ''' What the Find lookups share: the columns to read, the charts to read them for, the rows read.
+    ''' </summary>
+    Public MustInherit Class FindBase
+        Implements IDisposable
+        Protected _from As String = "*"
+        Protected _codes As String() = {}
+        Protected _rows As New List(Of DataRow)
+
+        Public Sub SetFromQuery(fromQuery As String)
+            _from = fromQuery
+        End Sub
+
+        Public Sub SetCodeArray(codes As String())
+            _codes = codes
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _rows.Clear()
+        End Sub
+    End Class
+
     Public Enum DoctorFindType
         yjDoctor
     End Enum
@@ -61,8 +83,7 @@ Namespace pelnodexModCommon
         End Function
 
         Public Class Find
-            Implements IDisposable
-            Private _rows As New List(Of DataRow)
+            Inherits FindBase
             Public Sub New(Optional findType As DoctorFindType = DoctorFindType.yjDoctor)
             End Sub
 
@@ -78,10 +99,6 @@ Namespace pelnodexModCommon
                                                    (Text(r, "dr_eymd") = "" OrElse Text(r, "dr_eymd") >= ymd))
                 Return New cspModCommon.DoctorModel With {.code = jinchal, .name = Text(row, "dr_name"), .kwamok = Text(row, "dr_kwamok")}
             End Function
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                _rows.Clear()
-            End Sub
         End Class
     End Class
 
@@ -90,13 +107,11 @@ Namespace pelnodexModCommon
         ''' Department names: kt codes "16" followed by the department code, per hanbang flag.
         ''' </summary>
         Public Class Find
-            Implements IDisposable
-            Private _from As String = "kt_code, kt_myung"
+            Inherits FindBase
             Private _where As String = ""
-            Private _rows As New List(Of DataRow)
 
-            Public Sub SetFromQuery(fromQuery As String)
-                _from = fromQuery
+            Public Sub New()
+                _from = "kt_code, kt_myung"
             End Sub
 
             Public Sub SetWhereQuery(whereQuery As String)
@@ -110,10 +125,6 @@ Namespace pelnodexModCommon
             Public Function GetKwamokName(kwamok As String) As String
                 Return Text(_rows.FirstOrDefault(Function(r) Text(r, "kt_code") = "16" & kwamok), "kt_myung")
             End Function
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                _rows.Clear()
-            End Sub
         End Class
     End Class
 
@@ -132,21 +143,10 @@ Namespace pelnodexModCommon
         ''' Bed history: which doctor and bed a chart had from each bsh_ymd on.
         ''' </summary>
         Public Class Find
-            Implements IDisposable
-            Private _from As String = "*"
-            Private _codes As String()
-            Private _rows As New List(Of DataRow)
-
-            Public Sub SetFromQuery(fromQuery As String)
-                _from = fromQuery
-            End Sub
-
-            Public Sub SetCodeArray(codes As String())
-                _codes = codes
-            End Sub
+            Inherits FindBase
 
             Public Sub SetData()
-                If _codes Is Nothing Then
+                If _codes.Length = 0 Then
                     _rows = Rows($"SELECT {_from} FROM bsh ORDER BY bsh_ymd DESC")
                 Else
                     _rows = Rows($"SELECT {_from} FROM bsh WHERE bsh_chart IN @codes ORDER BY bsh_ymd DESC", New With {.codes = _codes})
@@ -162,10 +162,6 @@ Namespace pelnodexModCommon
                     .chart = chart, .ibymd = Text(row, "bsh_ibymd"), .ymd = Text(row, "bsh_ymd"),
                     .jinchal = Text(row, "bsh_jinchal"), .bscode = Text(row, "bsh_bscode")}
             End Function
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                _rows.Clear()
-            End Sub
         End Class
     End Class
 
@@ -176,18 +172,7 @@ Namespace pelnodexModCommon
         End Structure
 
         Public Class Find
-            Implements IDisposable
-            Private _from As String = "*"
-            Private _codes As String() = {}
-            Private _rows As New List(Of DataRow)
-
-            Public Sub SetFromQuery(fromQuery As String)
-                _from = fromQuery
-            End Sub
-
-            Public Sub SetCodeArray(codes As String())
-                _codes = codes
-            End Sub
+            Inherits FindBase
 
             Public Sub SetData()
                 _rows = Rows($"SELECT {_from} FROM bohoja WHERE bo_chart IN @codes ORDER BY bo_seq", New With {.codes = _codes})
@@ -200,10 +185,6 @@ Namespace pelnodexModCommon
                 Dim row = _rows.FirstOrDefault(Function(r) Text(r, "bo_chart") = chart)
                 Return New BohojaModel With {.chart = chart, .tel = Text(row, "bo_tel")}
             End Function
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                _rows.Clear()
-            End Sub
         End Class
     End Class
 
@@ -212,8 +193,10 @@ Namespace pelnodexModCommon
         ''' Beds (host table bs); a bed code is the ward (3), the room (4) and the bed.
         ''' </summary>
         Public Class Find
-            Implements IDisposable
-            Private _rows As List(Of DataRow) = Rows("SELECT CONCAT(bs_dong, bs_sil, bs_bed) bs_code, bs_dong, bs_sil, bs_bed FROM bs")
+            Inherits FindBase
+            Public Sub New()
+                _rows = Rows("SELECT CONCAT(bs_dong, bs_sil, bs_bed) bs_code, bs_dong, bs_sil, bs_bed FROM bs")
+            End Sub
 
             Private Function GetRow(bscode As String) As DataRow
                 Return _rows.FirstOrDefault(Function(r) Text(r, "bs_code") = bscode)
@@ -230,10 +213,6 @@ Namespace pelnodexModCommon
             Public Function GetBed(bscode As String) As String
                 Return Text(GetRow(bscode), "bs_bed")
             End Function
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                _rows.Clear()
-            End Sub
         End Class
     End Class
 
@@ -247,12 +226,7 @@ Namespace pelnodexModCommon
         ''' The care periods (ich) of the charts that cover a day.
         ''' </summary>
         Public Class ItRead
-            Private _codes As String() = {}
-            Private _rows As New List(Of DataRow)
-
-            Public Sub SetCodeArray(codes As String())
-                _codes = codes
-            End Sub
+            Inherits FindBase
 
             Public Sub SetData(ymd As String)
                 _rows = Rows("SELECT ch_chart, ch_startymd, ch_endymd FROM ich WHERE ch_chart IN @codes AND ch_startymd <= @ymd " &
@@ -280,14 +254,9 @@ Namespace pelnodexModCommon
         ''' Diagnoses (js) of the charts, read from the saup's own database.
         ''' </summary>
         Public Class JsRead
-            Private _codes As String() = {}
+            Inherits FindBase
             Private _weibgu As String
             Private _db As String
-            Private _rows As New List(Of DataRow)
-
-            Public Sub SetCodeArray(codes As String())
-                _codes = codes
-            End Sub
 
             Public Sub SetVariables(saup As String, weibgu As String, hanbang As Boolean)
                 Dim db = SaupDb(saup, hanbang)

@@ -67,27 +67,3 @@ CREATE TABLE IF NOT EXISTS jy (jy_auto BIGINT AUTO_INCREMENT PRIMARY KEY, jy_sau
 CREATE TABLE IF NOT EXISTS jr (jr_auto BIGINT AUTO_INCREMENT PRIMARY KEY, jr_chart VARCHAR(20), jr_ymd VARCHAR(8), jr_weibgu VARCHAR(1),
   jr_yuhyung VARCHAR(2), jr_jinchal VARCHAR(10), jr_jrtime VARCHAR(6), jr_jdtime VARCHAR(6), jr_sntime VARCHAR(6),
   jr_dc VARCHAR(1) NOT NULL DEFAULT '0') DEFAULT CHARSET=utf8mb4;
-CREATE DATABASE IF NOT EXISTS jinryo02 CHARACTER SET utf8mb4;
-USE jinryo02;
-CREATE TABLE IF NOT EXISTS js (js_auto BIGINT AUTO_INCREMENT PRIMARY KEY, js_chart VARCHAR(20), js_weibgu VARCHAR(1), js_yuhyung VARCHAR(2),
-  js_ymd VARCHAR(8), js_main VARCHAR(1), js_skcode VARCHAR(20), js_etc4 VARCHAR(200)) DEFAULT CHARSET=utf8mb4;
-CREATE TABLE IF NOT EXISTS jy (jy_auto BIGINT AUTO_INCREMENT PRIMARY KEY, jy_saup VARCHAR(2), jy_chart VARCHAR(20), jy_ymd VARCHAR(8),
-  jy_weibgu VARCHAR(1), jy_yuhyung VARCHAR(2), jy_jinchal VARCHAR(10), jy_yscode VARCHAR(20), jy_ycode VARCHAR(20), jy_myung VARCHAR(200),
-  jy_gu VARCHAR(2), jy_inout VARCHAR(1), jy_ilto DOUBLE NOT NULL DEFAULT 0, jy_chongto INT NOT NULL DEFAULT 0, jy_danga VARCHAR(20), jy_kumak DOUBLE,
-  jy_hcode VARCHAR(20), jy_mcode VARCHAR(20), jy_orderday VARCHAR(8), jy_bilto VARCHAR(20), jy_dpgubun VARCHAR(2), jy_dpcode VARCHAR(20),
-  jy_sutakkiho VARCHAR(20), jy_etc2 VARCHAR(20), jy_dc VARCHAR(1) NOT NULL DEFAULT '0') DEFAULT CHARSET=utf8mb4;
-CREATE TABLE IF NOT EXISTS jr (jr_auto BIGINT AUTO_INCREMENT PRIMARY KEY, jr_chart VARCHAR(20), jr_ymd VARCHAR(8), jr_weibgu VARCHAR(1),
-  jr_yuhyung VARCHAR(2), jr_jinchal VARCHAR(10), jr_jrtime VARCHAR(6), jr_jdtime VARCHAR(6), jr_sntime VARCHAR(6),
-  jr_dc VARCHAR(1) NOT NULL DEFAULT '0') DEFAULT CHARSET=utf8mb4;
-CREATE DATABASE IF NOT EXISTS jinryo03 CHARACTER SET utf8mb4;
-USE jinryo03;
-CREATE TABLE IF NOT EXISTS js (js_auto BIGINT AUTO_INCREMENT PRIMARY KEY, js_chart VARCHAR(20), js_weibgu VARCHAR(1), js_yuhyung VARCHAR(2),
-  js_ymd VARCHAR(8), js_main VARCHAR(1), js_skcode VARCHAR(20), js_etc4 VARCHAR(200)) DEFAULT CHARSET=utf8mb4;
-CREATE TABLE IF NOT EXISTS jy (jy_auto BIGINT AUTO_INCREMENT PRIMARY KEY, jy_saup VARCHAR(2), jy_chart VARCHAR(20), jy_ymd VARCHAR(8),
-  jy_weibgu VARCHAR(1), jy_yuhyung VARCHAR(2), jy_jinchal VARCHAR(10), jy_yscode VARCHAR(20), jy_ycode VARCHAR(20), jy_myung VARCHAR(200),
-  jy_gu VARCHAR(2), jy_inout VARCHAR(1), jy_ilto DOUBLE NOT NULL DEFAULT 0, jy_chongto INT NOT NULL DEFAULT 0, jy_danga VARCHAR(20), jy_kumak DOUBLE,
-  jy_hcode VARCHAR(20), jy_mcode VARCHAR(20), jy_orderday VARCHAR(8), jy_bilto VARCHAR(20), jy_dpgubun VARCHAR(2), jy_dpcode VARCHAR(20),
-  jy_sutakkiho VARCHAR(20), jy_etc2 VARCHAR(20), jy_dc VARCHAR(1) NOT NULL DEFAULT '0') DEFAULT CHARSET=utf8mb4;
-CREATE TABLE IF NOT EXISTS jr (jr_auto BIGINT AUTO_INCREMENT PRIMARY KEY, jr_chart VARCHAR(20), jr_ymd VARCHAR(8), jr_weibgu VARCHAR(1),
-  jr_yuhyung VARCHAR(2), jr_jinchal VARCHAR(10), jr_jrtime VARCHAR(6), jr_jdtime VARCHAR(6), jr_sntime VARCHAR(6),
-  jr_dc VARCHAR(1) NOT NULL DEFAULT '0') DEFAULT CHARSET=utf8mb4;
