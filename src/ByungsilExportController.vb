@@ -17,11 +17,15 @@ Public Class ByungsilExportController
         dFind.SetData()
         Dim kkFind As New KtData.Find
 
+        ' Each inpatient under the bed his bed history puts him in today.
+        Dim byBed = inpatients.GroupBy(Function(x) bshFind.GetModel(x.Chart, ymd).bscode) _
+                              .ToDictionary(Function(g) g.Key, Function(g) g.First())
+
         Dim bsList As New List(Of ByungsilModel)
         For Each ward In wards
-            ' The patient whose bed history puts him in this bed today; an empty bed is skipped.
-            Dim ii = inpatients.Find(Function(x) bshFind.GetModel(x.Chart, ymd).bscode = ward.Bscode)
-            If ii Is Nothing Then Continue For
+            Dim ii As ItIchModel = Nothing
+            ' An empty bed is skipped.
+            If Not byBed.TryGetValue(ward.Bscode, ii) Then Continue For
 
             Dim bsh = bshFind.GetModel(ii.Chart, ymd)
             Dim doctor = dFind.GetDoctorModel(bsh.jinchal, ymd)
