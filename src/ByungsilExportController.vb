@@ -4,17 +4,15 @@ Imports cspModCommon
 ''' Rebuilds the ward board: every bed listed for today with the inpatient lying in it.
 ''' </summary>
 Public Class ByungsilExportController
+    Inherits ControllerBase
 
     Public Sub SaveToTable()
         Dim ymd As String = Now.ToString("yyyyMMdd")
         Dim wards As List(Of BsModel2) = BsRepository.GetWards(ymd)
         Dim inpatients As List(Of ItIchModel) = ItIchRepository.GetInpatientList(ymd, ymd)
 
-        Dim bshFind As New BshData.Find
-        bshFind.SetCodeArray(inpatients.Select(Function(x) x.Chart).ToArray())
-        bshFind.SetData()
-        Dim dFind As New DoctorData.Find
-        dFind.SetData()
+        Dim bshFind As BshData.Find = GetBshFind(inpatients.Select(Function(x) x.Chart))
+        Dim dFind As DoctorData.Find = GetDoctorNameFind()
         Dim kkFind As New KtData.Find
 
         ' Each inpatient under the bed his bed history puts him in today.

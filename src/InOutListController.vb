@@ -4,16 +4,14 @@ Imports cspModCommon
 ''' Rebuilds the admission and discharge list from every finished stay.
 ''' </summary>
 Public Class InOutListController
+    Inherits ControllerBase
 
     Public Sub SaveAll()
         Dim list As List(Of ItIchModel) = ItIchRepository.GetInOut()
         Dim charts = list.Select(Function(x) x.Chart).ToArray()
         Dim wjList As List(Of WjModel) = WjData.GetListByCharts(charts)
-        Dim bshFind As New BshData.Find
-        bshFind.SetCodeArray(charts)
-        bshFind.SetData()
-        Dim dFind As New DoctorData.Find
-        dFind.SetData()
+        Dim bshFind As BshData.Find = GetBshFind(charts)
+        Dim dFind As DoctorData.Find = GetDoctorNameFind()
         Dim kkFind As New KtData.Find
 
         Dim ioList As New List(Of InOutListModel)

@@ -4,6 +4,7 @@ Imports cspModCommon
 ''' Rebuilds the inpatient list of the view's range with the days each patient stayed.
 ''' </summary>
 Public Class InpatientListExportController
+    Inherits ControllerBase
     Private ReadOnly _view As IDateRange
 
     Public Sub New(view As IDateRange)
@@ -15,11 +16,8 @@ Public Class InpatientListExportController
         Dim eYmd As String = _view.EndDate.ToString("yyyyMMdd")
         Dim list As List(Of ItIchModel) = ItIchRepository.GetInpatientList(sYmd, eYmd)
 
-        Dim bshFind As New BshData.Find
-        bshFind.SetCodeArray(list.Select(Function(x) x.Chart).ToArray())
-        bshFind.SetData()
-        Dim dFind As New DoctorData.Find
-        dFind.SetData()
+        Dim bshFind As BshData.Find = GetBshFind(list.Select(Function(x) x.Chart))
+        Dim dFind As DoctorData.Find = GetDoctorNameFind()
 
         Dim ilList As New List(Of InpatientListModel)
         For Each ii In list
