@@ -1,3 +1,4 @@
+Imports Dapper
 Imports MySql.Data.MySqlClient
 
 Public Class ByungsilRepository
@@ -21,20 +22,17 @@ Public Class ByungsilRepository
     End Sub
 
     Public Shared Sub SaveAll(bsList As IEnumerable(Of ByungsilModel))
-        SaveMany(Of ByungsilModel)(
-            tableName:="byungsil",
-            models:=bsList,
-            fieldsFunc:=Function()
-                            Return "
+        ' Dapper runs this once per model, binding each @name to the property of that name.
+        pelnodexModCommon.modCommon.myCon.ChangeDatabase(DB)
+        pelnodexModCommon.modCommon.myCon.Execute("
+REPLACE INTO byungsil(
 bs_auto, bs_chart, bs_suname, bs_sex, bs_age, bs_yuhyungname, 
 bs_jongblname, bs_doctorname, bs_kwamokname, bs_dong, bs_sil, bs_bed,
-bs_fibymd, bs_ibymd, bs_teymd"
-                        End Function,
-            valuesQueryFunc:=Function(bs)
-                                 Return $"
-{bs.Auto}, '{bs.Chart}', '{bs.Suname}', '{bs.Sex}', {bs.Age}, '{bs.YuhyungName}',
- '{bs.JongblName}', '{bs.DoctorName}', '{bs.KwamokName}', '{bs.Dong}', '{bs.Sil}', '{bs.Bed}',
- '{bs.Fibymd}', '{bs.Ibymd}', '{bs.Teymd}'"
-                             End Function)
+bs_fibymd, bs_ibymd, bs_teymd
+) VALUES (
+@Auto, @Chart, @Suname, @Sex, @Age, @YuhyungName,
+ @JongblName, @DoctorName, @KwamokName, @Dong, @Sil, @Bed,
+ @Fibymd, @Ibymd, @Teymd
+)", bsList)
     End Sub
 End Class

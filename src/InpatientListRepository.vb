@@ -1,4 +1,5 @@
 Imports ConvenientLib
+Imports Dapper
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
@@ -14,26 +15,20 @@ Public Class InpatientListRepository
     Public Shared Sub SaveAll(models As IEnumerable(Of InpatientListModel))
         If Not models.Any Then Return
 
-        Dim valuesQueries() As String
-        valuesQueries = models _
-                        .Select(Function(il)
-                                    Return $"(
-{il.Auto}, '{il.Saup}', '{il.Chart}', '{il.Suname}', '{il.Sex}', {il.Age}, '{il.Yuhyung}',
-'{il.Yuhyungname}', '{il.Jongbl}', '{il.Jongblname}', '{il.Jinchal}',
-'{il.Doctorname}', '{il.Dong}', '{il.Sil}', '{il.Fymd}', '{il.Ibymd}',
-'{il.Teymd}', {il.Ibdays}, {il.Psydays}, {il.Ibtotdays}, {il.Psytotdays}
-)"
-                                End Function) _
-                        .ToArray
-        Dim valuesQuery As String = String.Join(",", valuesQueries)
-
-        Dim sql As String = $"
+        ' Dapper runs this once per model, binding each @name to the property of that name.
+        Dim sql As String = "
 REPLACE INTO inpatient_list(
   il_auto, il_saup, il_chart, il_suname, il_sex, il_age, il_yuhyung,
   il_yuhyungname, il_jongbl, il_jongblname, il_jinchal,
   il_doctorname, il_dong, il_sil, il_fymd, il_ibymd,
   il_teymd, il_ibdays, il_psydays, il_ibtotdays, il_psytotdays
-) VALUES {valuesQuery} "
-        Execute(sql)
+) VALUES (
+@Auto, @Saup, @Chart, @Suname, @Sex, @Age, @Yuhyung,
+@Yuhyungname, @Jongbl, @Jongblname, @Jinchal,
+@Doctorname, @Dong, @Sil, @Fymd, @Ibymd,
+@Teymd, @Ibdays, @Psydays, @Ibtotdays, @Psytotdays
+) "
+        pelnodexModCommon.modCommon.myCon.ChangeDatabase(RepositoryBase.DB)
+        pelnodexModCommon.modCommon.myCon.Execute(sql, models)
     End Sub
 End Class

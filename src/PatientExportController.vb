@@ -52,6 +52,8 @@ Public Structure PatientModel
         Me.teYmd = Trim(dR!it_teymd & "")
         Me.tel = Trim(dR!wj_tel & "")
         Me.hpTel = Trim(dR!wj_hptel & "")
+        Me.juso = Trim(dR!wj_juso & "")
+        Me.tki = Trim(dR!wj_tki & "")
         Me.itChamgo = Trim(dR!it_chamgo & "")
     End Sub
 End Structure

@@ -2,13 +2,14 @@ Imports cspModCommon.modCommon
 
 Public Class YsStatTempRepository
     ''' <summary>
-    ''' Sums ts_toyeo and ts_kumak per group as ts_sumtoyeo and ts_sumkumak. The sa_ columns come
-    ''' from a LEFT JOIN, so they are NULL when tsa_temp has no matching row.
+    ''' Sums ts_toyeo and ts_kumak per group as ts_sumtoyeo and ts_sumkumak. The join keys are read
+    ''' from tsl_temp; the other sa_ columns come from a LEFT JOIN, so they are NULL when tsa_temp
+    ''' has no matching row.
     ''' </summary>
     Public Shared Function GetAll() As List(Of YsStatTempModel)
         Dim query = "
-SELECT sa_saup, sa_chart, sa_weibgu, sa_suname, sa_sex,
- sa_yuhyung, sa_jinchal, sa_bscode, sa_skcode, sa_skmyung, ts_ymd,
+SELECT ts_saup, ts_chart, ts_weibgu, sa_suname, sa_sex,
+ ts_yuhyung, ts_jinchal, sa_bscode, sa_skcode, sa_skmyung, ts_ymd,
  ts_inout, ts_gu, ts_hcode, ts_hcodename, ts_mcode,
  ts_mcodename, ts_yscode, ts_ycode, ts_myung, ts_danga,
  SUM(ts_toyeo) ts_sumtoyeo, SUM(ts_kumak) ts_sumkumak

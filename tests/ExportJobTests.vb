@@ -25,6 +25,7 @@ Public Class ExportJobTests
         Assert.Equal("내과", row!p_kwamokname)
         Assert.Equal({"101", "0203", "01"}, {row!p_dong, row!p_sil, row!p_bed})
         Assert.Equal("010-9", row!p_bohotel)
+        Assert.Equal({"서울시 중구", "당뇨"}, {row!p_juso, row!p_tki})
         Assert.Equal("J18", row!p_skcode)
         Assert.Single(Consult("SELECT * FROM update_tracking WHERE ut_kind = 'PatientExport'"))
         Assert.NotEqual("", CType(panel.UploadControl, UploadControl).txtLastUpdate.Text)
@@ -74,6 +75,28 @@ Public Class ExportJobTests
         Assert.Equal("요양", row!bs_yuhyungname)
         Assert.Equal("건강보험", row!bs_jongblname)
         Assert.Equal("김의사", row!bs_doctorname)
+    End Sub
+
+    <Fact>
+    Sub WardBoardInpatientListAndBaseInfoUploadsKeepQuotesInNames()
+        Host("UPDATE wj SET wj_suname = 'O''Neil'; UPDATE it SET it_suname = 'O''Neil'")
+        Host("INSERT INTO snbaseinfo (sbi_chart, sbi_ymd, sbi_ibymd, sbi_guardianname) VALUES ('C1', '20240105', '20240101', 'O''Hara')")
+        Dim ward As New ByungsilExport, list As New InpatientListExport, baseInfo As New BaseInfoExport
+        For Each panel As IExportObserver In {ward, list, baseInfo}
+            Join(panel)
+        Next
+        list.StartDate = #2024-01-10#
+        list.EndDate = #2024-01-20#
+        baseInfo.StartDate = #2024-01-01#
+        baseInfo.EndDate = #2024-01-31#
+        For Each panel As IExportObserver In {ward, list, baseInfo}
+            ClickUpload(panel)
+        Next
+
+        Assert.Equal("O'Neil", Consult("SELECT * FROM byungsil").Single()!bs_suname)
+        Assert.Equal("O'Neil", Consult("SELECT * FROM inpatient_list").Single()!il_suname)
+        Dim row = Consult("SELECT * FROM baseinfo").Single()
+        Assert.Equal({"O'Neil", "O'Hara"}, {row!bi_suname, row!bi_guardianname})
     End Sub
 
     <Fact>
@@ -256,5 +279,19 @@ VALUES (2, 'C1', '20230301', '01', '04', 'D1', '20230301', '20230310', '1', '1')
         Assert.Equal({"6", "723"}, {row!ys_sumtoyeo, row!ys_sumkumak})
         Assert.Equal({"J18", "101", "20240101", "김의사", "건강보험"}, {row!ys_skcode, row!ys_dong, row!ys_fymd, row!ys_doctorname, row!ys_jongblname})
         Assert.False(panel.PrgBar.Visible)
+    End Sub
+
+    <Fact>
+    Sub YsStatUploadKeepsTheChartOfALineWithoutDoctor()
+        AddPrescription("20240105")
+        Host("UPDATE jy202401 SET jy_jinchal = NULL", db:="jinryo01")
+        Dim panel As New YsStatExport
+        Join(panel)
+        panel.StartDate = #2024-01-01#
+        panel.EndDate = #2024-01-31#
+        ClickUpload(panel)
+
+        Dim row = Consult("SELECT * FROM ys_stat").Single()
+        Assert.Equal({"01", "C1", "101"}, {row!ys_saup, row!ys_chart, row!ys_dong})
     End Sub
 End Class

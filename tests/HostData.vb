@@ -30,7 +30,7 @@ INSERT INTO setup VALUES ('01', 'N');
 INSERT INTO code VALUES ('유형', '04', '요양'), ('종별', '1', '건강보험'), ('hcode', 'H1', '내과처방'), ('mcode', 'M1', '정규'), ('sutak', 'S1', '외부검사소');
 INSERT INTO kt VALUES ('1601', '0', '내과');
 INSERT INTO doctor VALUES ('D1', '01', '김의사', '01', '20000101', '');
-INSERT INTO wj VALUES ('C1', '홍길동', 'M', '19500101', '5001011234567', '20240101', '02-1', '010-1');
+INSERT INTO wj VALUES ('C1', '홍길동', 'M', '19500101', '5001011234567', '20240101', '02-1', '010-1', '서울시 중구', '당뇨');
 INSERT INTO bohoja VALUES ('C1', 1, '010-9');
 INSERT INTO it (it_auto, it_chart, it_suname, it_sex, it_birthday, it_fymd, it_ibymd, it_etc2)
   VALUES (1, 'C1', '홍길동', 'M', '19500101', '20240101', '20240101', '1');
