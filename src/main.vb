@@ -53,11 +53,12 @@ Public Class Main
     Private Sub SetGrant()
         Dim dbName = "consultdb"
         Dim user = "consultuser"
-        Dim pw = "YOUR_DB_PASSWORD"
+        ' The password is the CONSULTDB_PASSWORD setting, with the built-in one as its default.
+        Dim pw = MySql.Data.MySqlClient.MySqlHelper.EscapeString(If(Environment.GetEnvironmentVariable("CONSULTDB_PASSWORD"), "YOUR_DB_PASSWORD"))
 
-        ' MySQL treats 'localhost' and '%' as separate accounts, so both get the grant; WITH GRANT
-        ' OPTION lets the user pass select on.
-        Dim sqls = String.Format(vbCrLf & "GRANT select ON {0}.* TO '{1}'@'localhost' IDENTIFIED BY '{2}' WITH GRANT OPTION; " & vbCrLf & "GRANT select ON {3}.* TO '{4}'@'%' IDENTIFIED BY '{5}' WITH GRANT OPTION;", dbName, user, pw, dbName, user, pw)
+        ' MySQL treats 'localhost' and '%' as separate accounts, so both get the grant. The user
+        ' reads only: it cannot pass select on.
+        Dim sqls = String.Format(vbCrLf & "GRANT select ON {0}.* TO '{1}'@'localhost' IDENTIFIED BY '{2}'; " & vbCrLf & "GRANT select ON {3}.* TO '{4}'@'%' IDENTIFIED BY '{5}';", dbName, user, pw, dbName, user, pw)
 
         ' Runs against the mysql database, since grants are stored there.
         modCommon.My_EXECUTE(modCommon.myCon, sqls, "mysql")

@@ -18,6 +18,7 @@ Public Class StartTests
     <Fact>
     Sub InitializeGrantsCreatesTheTablesAndReusesOneWindow()
         Host("DROP TABLE IF EXISTS snb_stat", db:="consultdb")
+        Host("DROP USER IF EXISTS 'consultuser'@'localhost', 'consultuser'@'%'")
         modCommon.BaseListR.consultDB.사용 = True
         Dim plugIn As New Main()
         plugIn.Initialize()
@@ -26,6 +27,7 @@ Public Class StartTests
         Assert.Equal(16, Consult("SHOW TABLES").Count)
         Dim grants = modCommon.My_SELECT(modCommon.myCon, "SHOW GRANTS FOR 'consultuser'@'localhost'", "mysql").Rows.Cast(Of DataRow)
         Assert.Contains(grants, Function(g) CStr(g(0)).Contains("GRANT SELECT ON `consultdb`.*"))
+        Assert.DoesNotContain(grants, Function(g) CStr(g(0)).Contains("WITH GRANT OPTION"))
         Dim window = Application.OpenForms.OfType(Of FrmMain).Single()
         Assert.True(window.Visible)
         Assert.Equal(14, window.FlowLayoutPanel1.Controls.OfType(Of IExportObserver).Count)
