@@ -72,8 +72,10 @@ Public Class BungiControl
     End Sub
 
     Private Sub BungiControl_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Year = Now.Year
-        Bungi = GetBungi(Now)
+        ' 15–31 December find no quarter of this year: they open quarter 1 of the next year.
+        Dim bungiNow = GetBungi(Now)
+        Year = If(bungiNow = 0, Now.Year + 1, Now.Year)
+        Bungi = If(bungiNow = 0, 1, bungiNow)
     End Sub
 
     Public Sub New()
