@@ -1,10 +1,10 @@
 Public Class PrescriptionExport
     Implements IExportObserver
-    Private _cont As PrescriptionExprotController
+    Private _cont As PrescriptionExportController
     Private _isDesignMode As Boolean
 
     Public Sub New()
-        _cont = New PrescriptionExprotController
+        _cont = New PrescriptionExportController
 
         ' This call is required by the designer.
         InitializeComponent()

@@ -16,10 +16,10 @@ Public Class TestForm
     ''' Loads prescription models for a fixed date and binds them to the grid as a DataTable.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim controll As PrescriptionExprotController = New PrescriptionExprotController
-        controll.SetDate(#1/1/2019#)
-        controll.SetModelList()
-        FpSpread1.DataSource = CsConvert.StructToDataTable(Of PrescriptionModel)(controll.prList)
+        Dim controller As New PrescriptionExportController
+        controller.SetDate(#1/1/2019#)
+        controller.SetModelList()
+        FpSpread1.DataSource = CsConvert.StructToDataTable(Of PrescriptionModel)(controller.prList)
         Dim sql As String = "SELECT * FROM setup"
         ' Reads the setup table and serialises it to an XML string with its schema.
         CsXML.DataTableToXmlString(My_SELECT(myCon, sql, WSREC.DBDir), "123", XmlWriteMode.WriteSchema)

@@ -39,7 +39,7 @@ CREATE TABLE IF NOT EXISTS patient (
   p_currentdate DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP ON UPDATE CURRENT_TIMESTAMP
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
--- PrescriptionExprotController: DELETE by pr_ymd, then INSERT, SELECT MAX(pr_currentdate)
+-- PrescriptionExportController: DELETE by pr_ymd, then INSERT, SELECT MAX(pr_currentdate)
 CREATE TABLE IF NOT EXISTS prescription (
   pr_auto BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   pr_ymd VARCHAR(50) NULL DEFAULT NULL,

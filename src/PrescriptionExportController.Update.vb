@@ -2,7 +2,7 @@ Imports Dapper
 Imports pelnodexModCommon
 Imports pelnodexModCommon.modCommon
 
-Partial Public Class PrescriptionExprotController
+Partial Public Class PrescriptionExportController
 
     ''' <summary>
     ''' Lookup data is loaded once for all charts, and then each model is completed. PrescriptionModel

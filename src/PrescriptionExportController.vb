@@ -2,7 +2,7 @@ Imports cspModCommon
 Imports Dapper
 Imports MySql.Data.MySqlClient
 
-Partial Public Class PrescriptionExprotController
+Partial Public Class PrescriptionExportController
     Inherits ExportControllerBase
 
     Public prList As List(Of PrescriptionModel)
