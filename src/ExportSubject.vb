@@ -71,7 +71,7 @@ Public Class ExportSubject
             ' The time is saved before the display refresh so ExportDate and LastUpdate show
             ' the new value. It is also saved before the export runs, so it is recorded even
             ' if the export throws.
-            Dim doMe As New Action(Sub()
+            Dim saveUploadTime As New Action(Sub()
                                        UpdateTrackingRepository.Save(GetObserverClassName(obj))
                                        SetExportDate(obj)
                                        SetLastUpdate(obj)
@@ -83,13 +83,13 @@ Public Class ExportSubject
                                                    ' A timer run resets the range to now first,
                                                    ' replacing any range the user typed.
                                                    SetDateRange(obj)
-                                                   doMe.Invoke()
+                                                   saveUploadTime.Invoke()
                                                    obj.TimerExport()
                                                End Sub
             AddHandler obj.UploadControl.UploadButtonClick, Sub()
                                                                 ' The range is not reset here, so a manual upload
                                                                 ' uses the user's dates.
-                                                                doMe.Invoke()
+                                                                saveUploadTime.Invoke()
                                                                 obj.ManuallyExport()
                                                             End Sub
         Next

@@ -27,14 +27,14 @@ Public Class InpatientYCountExportController
 
         For Each jp As KeyValuePair(Of String, DateCountRecord) In d
             Dim ymd As String = jp.Key
-            Dim dr As DateCountRecord = jp.Value
+            Dim counts As DateCountRecord = jp.Value
 
             ' Only these five care types are exported, so each date in the dictionary produces
             ' exactly five rows.
-            Dim ino As String() = New String() {"04", "05", "07", "08", "09"}
-            For Each yuhyung As String In ino
+            Dim yuhyungs As String() = {"04", "05", "07", "08", "09"}
+            For Each yuhyung As String In yuhyungs
                 ' CInt(Val("04")) is 4, so the code's numeric value is the index into ycR.
-                Dim rec As YuhyungCountRecord = dr.ycR(CInt(Val(yuhyung)))
+                Dim rec As YuhyungCountRecord = counts.ycR(CInt(Val(yuhyung)))
                 Dim p As New InpatientYCountModel With {
                     .Saup = saup,
                     .Ymd = ymd,

@@ -33,7 +33,7 @@ Public Class SpecificPatientExportController
 
         Dim result As New List(Of SpecificPatientModel)
         For Each ii In itichList
-            Dim hb = GetHanbangBySaup(ii.Saup)
+            Dim hanbang = GetHanbangBySaup(ii.Saup)
 
             Dim sp As New SpecificPatientModel() With {
                         .Chart = ii.Chart,
@@ -50,10 +50,10 @@ Public Class SpecificPatientExportController
                     }
             ' Department names and diagnosis reading depend on the patient's saup, so these
             ' lookups are reset per patient.
-            kkFind.SetData(hb)
+            kkFind.SetData(hanbang)
             dFind.SetData()
             bshFind.SetData()
-            jsRead.SetVariables(ii.Saup, "1", hb)
+            jsRead.SetVariables(ii.Saup, "1", hanbang)
 
             ' Ward and doctor are taken at the start date of the condition period.
             Dim bsh = bshFind.GetModel(sp.Chart, sp.Startymd)
@@ -95,14 +95,14 @@ Public Class SpecificPatientExportController
         If spList.Count = 0 Then Exit Sub
 
         ' For example, start dates 20240228 and 20240305 clear 202402 and 202403.
-        Dim spms = From sp In spList
-                   Let spYm = Left(sp.Startymd, 6)
-                   Group By spYm Into Group
-                   Select spYm
+        Dim startYms = From sp In spList
+                       Let spYm = Left(sp.Startymd, 6)
+                       Group By spYm Into Group
+                       Select spYm
 
 
-        For Each yx In spms
-            SpecificPatientRepository.DeleteByYm(yx)
+        For Each startYm In startYms
+            SpecificPatientRepository.DeleteByYm(startYm)
         Next
 
         SpecificPatientRepository.SaveAll(spList)
@@ -111,8 +111,7 @@ Public Class SpecificPatientExportController
     Public Sub SaveByRange()
         For Each ym In DateUtils.LoopMonthRange(_view.StartDate,
                                                 _view.EndDate)
-            Dim ymString As String = ym.ToString("yyyyMM")
-            SaveByYm(ymString)
+            SaveByYm(ym.ToString("yyyyMM"))
         Next
     End Sub
 
@@ -120,8 +119,7 @@ Public Class SpecificPatientExportController
     ''' Uses the month of the local system clock.
     ''' </summary>
     Public Sub SaveCurrent()
-        Dim ymString As String = Now.ToString("yyyyMM")
-        SaveByYm(ymString)
+        SaveByYm(Now.ToString("yyyyMM"))
     End Sub
 
     ''' <summary>

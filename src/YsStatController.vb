@@ -9,7 +9,6 @@ Public Class YsStatController
     Inherits ControllerBase
 
     Public Sub New(view As IDateRange)
-        MyBase.New()
         _view = view
     End Sub
 
@@ -23,47 +22,44 @@ Public Class YsStatController
 
         ' Built with the same start and end strings that later bound the delete, so the rebuilt
         ' rows cover exactly the replaced range.
-        Dim _build = New pelnodexStat.TongSATempDataBuilder(True).BuildSymdAndEymd(symd, eymd).BuildBarPercentageCallback(progressCallback)
+        Dim builder = New pelnodexStat.TongSATempDataBuilder(True).BuildSymdAndEymd(symd, eymd).BuildBarPercentageCallback(progressCallback)
         ' The temporary tables must exist before DataAdd fills them.
-        _build.CreateTempTables()
+        builder.CreateTempTables()
 
         ' The list of saups is looked up by start date only.
         Dim saups = DoctorData.GetSaups(symd)
         For Each saup In saups
-            _build.DataAdd(saup)
+            builder.DataAdd(saup)
         Next
-        _build.TmpDataAdd("")
+        builder.TmpDataAdd("")
         Dim all = YsStatTempRepository.GetAll()
         ' Select is deferred, so each lookup that enumerates charts reruns it over all.
         Dim charts = all.Select(Function(x) x.Chart)
         Dim bshFind = GetBshFind(charts)
         Dim wjs = WjData.GetListByCharts(charts)
-        Dim ddatas = GetDoctorNameFind()
+        Dim dFind = GetDoctorNameFind()
         ' These lookups are fetched once before the loop so each row does not query again.
-        Dim kds = New KtData.Find()
+        Dim kkFind = New KtData.Find()
 
-        Dim mlist As New List(Of YsStatModel)
+        Dim ysList As New List(Of YsStatModel)
         For Each x In all
-            Dim doctor = ddatas.GetDoctorModel(x.Jinchal, x.Ymd)
+            Dim doctor = dFind.GetDoctorModel(x.Jinchal, x.Ymd)
             ' This is a string comparison, true for codes that sort at or after "80", such as
             ' "85".
-            kds.SetData(doctor.kwamok >= "80")
+            kkFind.SetData(doctor.kwamok >= "80")
             Dim wj = wjs.Find(Function(r) r.chart = x.Chart)
-            ' Age is counted at the row's Ymd, not at today's date.
-            Dim chartage = modCommon.AgeCalculate2(x.Ymd, wj.birthday)
-
             Dim model = New YsStatModel With {
                 .Saup = x.Saup,
                 .Weibgu = x.Weibgu,
                 .Chart = x.Chart,
                 .Suname = x.Suname,
                 .Sex = x.Sex,
-                .Age = chartage,
+                .Age = modCommon.AgeCalculate2(x.Ymd, wj.birthday),
                 .Yuhyung = x.Yuhyung,
                 .Jinchal = x.Jinchal,
                 .Doctorname = doctor.name,
                 .Kwamok = doctor.kwamok,
-                .Kwamokname = kds.GetKwamokName(doctor.kwamok),
+                .Kwamokname = kkFind.GetKwamokName(doctor.kwamok),
                 .Skcode = x.Skcode,
                 .Skmyung = x.Skmyung,
                 .Ymd = x.Ymd,
@@ -88,12 +84,12 @@ Public Class YsStatController
             model.Ibymd = bsInfo.jaewonymd
             model.Jongbl = bsInfo.jongbl
             model.Jongblname = bsInfo.jongblname
-            mlist.Add(model)
+            ysList.Add(model)
         Next
         ' The delete runs only after every row is built, so an exception in the loop leaves stored
         ' rows untouched.
         YsStatRepository.DeleteByYmdRange(symd, eymd)
-        YsStatRepository.SaveAll(mlist)
+        YsStatRepository.SaveAll(ysList)
         ' Called with 0, 0 once saving ends.
         progressCallback.Invoke(0, 0)
     End Sub
