@@ -66,15 +66,13 @@ Public Class PtScheduleController
                     .Name = pt.Ysmyung,
                     .Danga = danga
                 }
-            ' Item1 goes to Jongbl, Item2 to Jongblname, Item3 to Ibymd, Item5 to Dong and Item6
-            ' to Sil.
             Dim ibs = GetIbData(pt.Chart, pt.Ymd, pt.Yuhyung, bshFind)
 
-            ptsdModel.Ibymd = ibs.Item3
-            ptsdModel.Dong = ibs.Item5
-            ptsdModel.Sil = ibs.Item6
-            ptsdModel.Jongbl = ibs.Item1
-            ptsdModel.Jongblname = ibs.Item2
+            ptsdModel.Ibymd = ibs.ibymd
+            ptsdModel.Dong = ibs.dong
+            ptsdModel.Sil = ibs.sil
+            ptsdModel.Jongbl = ibs.jongbl
+            ptsdModel.Jongblname = ibs.jongblname
 
             result.Add(ptsdModel)
         Next
@@ -86,9 +84,7 @@ Public Class PtScheduleController
     End Sub
 
     Friend Sub SaveRange(ByVal startDate As Date, ByVal endDate As Date)
-        Dim loop_months = DateUtils.LoopMonthRange(startDate, endDate)
-
-        For Each ym In loop_months
+        For Each ym In DateUtils.LoopMonthRange(startDate, endDate)
 
             ' For Feb 2024 this gives "20240201" to "20240229". DaysInMonth supplies the leap day.
             Dim sYmd As String = String.Format("{0}{1:00}01", ym.Year, ym.Month)

@@ -17,7 +17,7 @@ Public Class WeJinListController
         Dim saups = DoctorData.GetSaups(sYmd)
 
         Dim dFind = GetDoctorNameFind()
-        Dim kk As New KtData.Find
+        Dim kkFind As New KtData.Find
         ' Temporary data is built for every saup before any list is read.
         saups.ForEach(Sub(s) builder.TmpDataAdd(s, sYmd, eYmd))
 
@@ -29,14 +29,14 @@ Public Class WeJinListController
             Dim charts = From x In list Select x.Chart
             Dim wjList = WjData.GetListByCharts(charts)
             ' Patient and ward lookups are limited to the charts of this saup.
-            Dim bsh = GetBshFind(charts)
+            Dim bshFind = GetBshFind(charts)
 
 
             For Each weJin In list
                 Dim wj = wjList.Find(Function(x) x.chart = weJin.Chart)
                 Dim dModel = dFind.GetDoctorModel(weJin.Jinchal, weJin.Ymd)
 
-                kk.SetData(modCommon.GetHanbangBySaup(saup))
+                kkFind.SetData(modCommon.GetHanbangBySaup(saup))
 
                 Dim newWeJinModel As New WeJinModel() With
                     {
@@ -52,14 +52,14 @@ Public Class WeJinListController
                         .Yuhyung = weJin.Yuhyung,
                         .Yuhyungname = modCommon.CodeMyungSeek("유형", weJin.Yuhyung, False),
                         .Kwamok = dModel.kwamok,
-                        .Kwamokname = kk.GetKwamokName(dModel.kwamok),
+                        .Kwamokname = kkFind.GetKwamokName(dModel.kwamok),
                         .Jinchal = weJin.Jinchal,
                         .Doctorname = dModel.name
                     }
                 ' Only the insurance category and its name are used from this result.
-                Dim ibs = GetIbData(weJin.Chart, weJin.Ymd, weJin.Yuhyung, bsh)
-                newWeJinModel.Jongbl = ibs.Item1
-                newWeJinModel.Jongblname = ibs.Item2
+                Dim ibs = GetIbData(weJin.Chart, weJin.Ymd, weJin.Yuhyung, bshFind)
+                newWeJinModel.Jongbl = ibs.jongbl
+                newWeJinModel.Jongblname = ibs.jongblname
                 resultData.Add(newWeJinModel)
             Next
 
