@@ -4,7 +4,7 @@ Imports Dapper
 
 Public Class ChungActRepository
     Public Shared Sub DeleteByChasu(chasu As String)
-        myCon.ChangeDatabase("consultdb")
+        myCon.ChangeDatabase(consultDatabase)
         myCon.Execute(
             "
 DELETE FROM chung_act
@@ -12,7 +12,7 @@ WHERE ca_chasu = @chasu", New With {.chasu = chasu})
     End Sub
 
     Public Shared Sub SaveAll(caList As IEnumerable(Of ChungActModel))
-        myCon.ChangeDatabase("consultdb")
+        myCon.ChangeDatabase(consultDatabase)
         myCon.Execute("
 INSERT INTO chung_act(
   ca_chasu, ca_saup, ca_chart, ca_suname, ca_sex, ca_age,

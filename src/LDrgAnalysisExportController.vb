@@ -51,8 +51,6 @@ Public Class LDrgAnalysisExportController
 
     Private Function GetLaList() As List(Of LDrgAnalysisModel)
         Dim listSaup As List(Of String) = DoctorData.GetSaups(Nothing)
-        GetBshFind(Nothing)
-        GetDoctorNameFind()
         Dim kwamokFind As New KtData.Find
         Dim laList As New List(Of LDrgAnalysisModel)
 

@@ -86,8 +86,7 @@ ORDER BY it_chart ASC, ch_ibymd ASC, ch_yuhyung ASC "
         Dim dt = My_SELECT(myCon, query, WSREC.DBDir)
         If dt.Rows.Count > 0 Then
             For Each dR As DataRow In dt.Rows
-                Dim pModel = New PatientModel(dR, ymd)
-                pList.Add(pModel)
+                pList.Add(New PatientModel(dR, ymd))
             Next
         End If
         dt.Dispose()
@@ -108,13 +107,13 @@ p_hptel, p_bohotel, p_yuhyung, p_jinchal, p_doctorname, p_kwamok, p_kwamokname, 
 p_fymd, p_ibymd, p_teymd, p_tki, p_itchamgo, p_skcode, p_skname)
 VALUES {GetValues()};"
 
-        My_EXECUTE(myCon, query, "consultdb")
+        My_EXECUTE(myCon, query, consultDatabase)
     End Sub
     Public Function GetLastInsertDate() As Date
         ' Returns Nothing (Date.MinValue) when the table is empty.
         Dim maxDate As Date = Nothing
         Dim query = "SELECT MAX(p_currentdate) maxDate FROM patient "
-        Dim dt = My_SELECT(myCon, query, "consultdb")
+        Dim dt = My_SELECT(myCon, query, consultDatabase)
         If dt.Rows.Count > 0 Then
             With dt.Rows(0)
                 If Not .IsNull("maxDate") Then
@@ -181,8 +180,8 @@ VALUES {GetValues()};"
             Dim boho = pBoho.GetModel(pt.chart)
             ' This uses the kwamok read from ich; it is replaced by the doctor's kwamok a few
             ' lines below, so keep this line first.
-            Dim isKyung As Boolean = pt.kwamok >= "80"
-            pKt.SetData(isKyung)
+            Dim hanbang As Boolean = pt.kwamok >= "80"
+            pKt.SetData(hanbang)
 
             pt.jinchal = bsh.jinchal
             pt.doctorName = doctor.name
@@ -192,9 +191,9 @@ VALUES {GetValues()};"
             pt.dong = pBed.GetDongName(bsh.bscode)
             pt.sil = pBed.GetSilName(bsh.bscode)
             pt.ho = pBed.GetBed(bsh.bscode)
-            Dim isKtSetupYmd = pIt.GetYmd(pt.chart, ymd)
-            pJs.SetVariables(pt.saup, "1", isKyung)
-            Dim sk = pJs.GetMainSkRecord(pt.chart, pt.yuhyung, isKtSetupYmd.startYmd, isKtSetupYmd.endYmd)
+            Dim period = pIt.GetYmd(pt.chart, ymd)
+            pJs.SetVariables(pt.saup, "1", hanbang)
+            Dim sk = pJs.GetMainSkRecord(pt.chart, pt.yuhyung, period.startYmd, period.endYmd)
 
 
             pt.skCode = sk.skCode

@@ -17,7 +17,7 @@ Partial Public Class PrescriptionExportController
     Public Sub SetModelList()
         prList.Clear()
 
-        Dim saupList As String() = New String(2) {"01", "02", "03"}
+        Dim saupList As String() = {"01", "02", "03"}
 
         For Each saup In saupList
             Dim db As String = GetDatabase(saup)
@@ -46,9 +46,7 @@ GROUP BY jy_auto "
 
             If dt.Rows.Count > 0 Then
                 For Each dr As DataRow In dt.Rows
-                    Dim p As New PrescriptionModel(dr, ymd, hanbang)
-
-                    prList.Add(p)
+                    prList.Add(New PrescriptionModel(dr, ymd, hanbang))
                 Next
             End If
 
@@ -77,7 +75,7 @@ GROUP BY jy_auto "
         pr_sutakcode, pr_sutakname, pr_hanbang)
         VALUES {GetValues()};"
 
-        modCommon.My_EXECUTE(modCommon.myCon, sql, "consultdb")
+        modCommon.My_EXECUTE(modCommon.myCon, sql, consultDatabase)
     End Sub
 
     ''' <summary>
@@ -107,7 +105,7 @@ GROUP BY jy_auto "
     Public Function GetLastInsertDate() As Date
         Dim datMax As Date = Nothing
         Dim sql As String = "SELECT MAX(pr_currentdate) maxDate FROM prescription "
-        Dim dt As DataTable = modCommon.My_SELECT(modCommon.myCon, sql, "consultdb")
+        Dim dt As DataTable = modCommon.My_SELECT(modCommon.myCon, sql, consultDatabase)
 
         If dt.Rows.Count > 0 Then
             Dim dr As DataRow = dt.Rows(0)

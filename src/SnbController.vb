@@ -14,8 +14,7 @@ Public Class SnbController
     ''' Both dates only pick the months. Every month they touch is exported in full.
     ''' </summary>
     Public Sub SaveRange(ByVal startDate As Date, ByVal endDate As Date)
-        Dim loop_months = DateUtils.LoopMonthRange(startDate, endDate)
-        For Each ym In loop_months
+        For Each ym In DateUtils.LoopMonthRange(startDate, endDate)
             ' For example, March 2024 gives "202403", which keys both the read and the delete.
             Dim ymStr As String = $"{ym:yyyyMM}"
             Dim list As List(Of SnBatchModel) = SnBatchRepository.GetByYm(ymStr)
@@ -28,7 +27,7 @@ Public Class SnbController
                     .Chart = item.Chart,
                     .Suname = item.Suname,
                     .Sex = item.Sex,
-                    .Age = CInt(item.Age),
+                    .Age = item.Age,
                     .Yuhyung = item.Yuhyung,
                     .Jongbl = item.Jongbl,
                     .Jinchal = item.Jinchal,

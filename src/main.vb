@@ -25,7 +25,7 @@ Public Class Main
     End Sub
 
     Private Sub CreateTables()
-        Dim dbname = "consultdb"
+        Dim dbname = consultDatabase
         Dim tblCreates As New List(Of clsVarSetup.CreateTableRecord)
 
         ' Each record passes dbname twice.
@@ -51,7 +51,7 @@ Public Class Main
     End Sub
 
     Private Sub SetGrant()
-        Dim dbName = "consultdb"
+        Dim dbName = consultDatabase
         Dim user = "consultuser"
         ' The password is the CONSULTDB_PASSWORD setting, with the built-in one as its default.
         Dim pw = MySql.Data.MySqlClient.MySqlHelper.EscapeString(If(Environment.GetEnvironmentVariable("CONSULTDB_PASSWORD"), "YOUR_DB_PASSWORD"))
